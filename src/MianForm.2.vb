@@ -25,6 +25,188 @@ Partial Public Class MianForm
     End Sub
 
     'Required by the Windows Form Designer
+    'Only the axis status view is created here; the other declared controls stay uncreated.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.Status = New System.Windows.Forms.GroupBox()
+        Me.LogPos = New System.Windows.Forms.Label()
+        Me.ActPos = New System.Windows.Forms.Label()
+        Me.RunSpeed = New System.Windows.Forms.Label()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.Label26 = New System.Windows.Forms.Label()
+        Me.Label27 = New System.Windows.Forms.Label()
+        Me.Label28 = New System.Windows.Forms.Label()
+        Me.LogPosX = New System.Windows.Forms.Label()
+        Me.ActPosX = New System.Windows.Forms.Label()
+        Me.RunSpeedX = New System.Windows.Forms.Label()
+        Me.LogPosY = New System.Windows.Forms.Label()
+        Me.ActPosY = New System.Windows.Forms.Label()
+        Me.RunSpeedY = New System.Windows.Forms.Label()
+        Me.LogPosZ = New System.Windows.Forms.Label()
+        Me.ActPosZ = New System.Windows.Forms.Label()
+        Me.RunSpeedZ = New System.Windows.Forms.Label()
+        Me.LogPosA = New System.Windows.Forms.Label()
+        Me.ActPosA = New System.Windows.Forms.Label()
+        Me.RunSpeedA = New System.Windows.Forms.Label()
+        Me.Status.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Timer1
+        '
+        Me.Timer1.Interval = 100
+        '
+        'Status
+        '
+        Me.Status.Controls.AddRange(New System.Windows.Forms.Control() {Me.LogPos, Me.ActPos, Me.RunSpeed, Me.Label25, Me.Label26, Me.Label27, Me.Label28, Me.LogPosX, Me.ActPosX, Me.RunSpeedX, Me.LogPosY, Me.ActPosY, Me.RunSpeedY, Me.LogPosZ, Me.ActPosZ, Me.RunSpeedZ, Me.LogPosA, Me.ActPosA, Me.RunSpeedA})
+        Me.Status.Location = New System.Drawing.Point(12, 12)
+        Me.Status.Name = "Status"
+        Me.Status.Size = New System.Drawing.Size(400, 150)
+        Me.Status.Text = "Status"
+        '
+        'LogPos
+        '
+        Me.LogPos.Location = New System.Drawing.Point(60, 20)
+        Me.LogPos.Name = "LogPos"
+        Me.LogPos.Size = New System.Drawing.Size(100, 20)
+        Me.LogPos.Text = "Command position"
+        '
+        'ActPos
+        '
+        Me.ActPos.Location = New System.Drawing.Point(170, 20)
+        Me.ActPos.Name = "ActPos"
+        Me.ActPos.Size = New System.Drawing.Size(100, 20)
+        Me.ActPos.Text = "Actual position"
+        '
+        'RunSpeed
+        '
+        Me.RunSpeed.Location = New System.Drawing.Point(280, 20)
+        Me.RunSpeed.Name = "RunSpeed"
+        Me.RunSpeed.Size = New System.Drawing.Size(100, 20)
+        Me.RunSpeed.Text = "Speed"
+        '
+        'Label25
+        '
+        Me.Label25.Location = New System.Drawing.Point(15, 45)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(40, 20)
+        Me.Label25.Text = "X"
+        '
+        'LogPosX
+        '
+        Me.LogPosX.Location = New System.Drawing.Point(60, 45)
+        Me.LogPosX.Name = "LogPosX"
+        Me.LogPosX.Size = New System.Drawing.Size(100, 20)
+        Me.LogPosX.Text = "0"
+        '
+        'ActPosX
+        '
+        Me.ActPosX.Location = New System.Drawing.Point(170, 45)
+        Me.ActPosX.Name = "ActPosX"
+        Me.ActPosX.Size = New System.Drawing.Size(100, 20)
+        Me.ActPosX.Text = "0"
+        '
+        'RunSpeedX
+        '
+        Me.RunSpeedX.Location = New System.Drawing.Point(280, 45)
+        Me.RunSpeedX.Name = "RunSpeedX"
+        Me.RunSpeedX.Size = New System.Drawing.Size(100, 20)
+        Me.RunSpeedX.Text = "0"
+        '
+        'Label26
+        '
+        Me.Label26.Location = New System.Drawing.Point(15, 70)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(40, 20)
+        Me.Label26.Text = "Y"
+        '
+        'LogPosY
+        '
+        Me.LogPosY.Location = New System.Drawing.Point(60, 70)
+        Me.LogPosY.Name = "LogPosY"
+        Me.LogPosY.Size = New System.Drawing.Size(100, 20)
+        Me.LogPosY.Text = "0"
+        '
+        'ActPosY
+        '
+        Me.ActPosY.Location = New System.Drawing.Point(170, 70)
+        Me.ActPosY.Name = "ActPosY"
+        Me.ActPosY.Size = New System.Drawing.Size(100, 20)
+        Me.ActPosY.Text = "0"
+        '
+        'RunSpeedY
+        '
+        Me.RunSpeedY.Location = New System.Drawing.Point(280, 70)
+        Me.RunSpeedY.Name = "RunSpeedY"
+        Me.RunSpeedY.Size = New System.Drawing.Size(100, 20)
+        Me.RunSpeedY.Text = "0"
+        '
+        'Label27
+        '
+        Me.Label27.Location = New System.Drawing.Point(15, 95)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(40, 20)
+        Me.Label27.Text = "Z"
+        '
+        'LogPosZ
+        '
+        Me.LogPosZ.Location = New System.Drawing.Point(60, 95)
+        Me.LogPosZ.Name = "LogPosZ"
+        Me.LogPosZ.Size = New System.Drawing.Size(100, 20)
+        Me.LogPosZ.Text = "0"
+        '
+        'ActPosZ
+        '
+        Me.ActPosZ.Location = New System.Drawing.Point(170, 95)
+        Me.ActPosZ.Name = "ActPosZ"
+        Me.ActPosZ.Size = New System.Drawing.Size(100, 20)
+        Me.ActPosZ.Text = "0"
+        '
+        'RunSpeedZ
+        '
+        Me.RunSpeedZ.Location = New System.Drawing.Point(280, 95)
+        Me.RunSpeedZ.Name = "RunSpeedZ"
+        Me.RunSpeedZ.Size = New System.Drawing.Size(100, 20)
+        Me.RunSpeedZ.Text = "0"
+        '
+        'Label28
+        '
+        Me.Label28.Location = New System.Drawing.Point(15, 120)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(40, 20)
+        Me.Label28.Text = "A"
+        '
+        'LogPosA
+        '
+        Me.LogPosA.Location = New System.Drawing.Point(60, 120)
+        Me.LogPosA.Name = "LogPosA"
+        Me.LogPosA.Size = New System.Drawing.Size(100, 20)
+        Me.LogPosA.Text = "0"
+        '
+        'ActPosA
+        '
+        Me.ActPosA.Location = New System.Drawing.Point(170, 120)
+        Me.ActPosA.Name = "ActPosA"
+        Me.ActPosA.Size = New System.Drawing.Size(100, 20)
+        Me.ActPosA.Text = "0"
+        '
+        'RunSpeedA
+        '
+        Me.RunSpeedA.Location = New System.Drawing.Point(280, 120)
+        Me.RunSpeedA.Name = "RunSpeedA"
+        Me.RunSpeedA.Size = New System.Drawing.Size(100, 20)
+        Me.RunSpeedA.Text = "0"
+        '
+        'MianForm
+        '
+        Me.ClientSize = New System.Drawing.Size(424, 174)
+        Me.Controls.Add(Me.Status)
+        Me.Name = "MianForm"
+        Me.Text = "Demo"
+        Me.Status.ResumeLayout(False)
+        Me.ResumeLayout(False)
+    End Sub
 
 #End Region
 #Region "Variable definition"

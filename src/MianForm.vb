@@ -47,6 +47,7 @@ Partial Public Class MianForm
 
 
     Public m_addMode As Integer
+    Public m_decFlag As Integer '1：连续模式，才写减速度
 
     ''' <summary>
     ''' These mode values all read 0 until something assigns them. A 0 cannot be told apart from
