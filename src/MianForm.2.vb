@@ -70,14 +70,14 @@ Partial Public Class MianForm
         Me.LogPos.Location = New System.Drawing.Point(60, 20)
         Me.LogPos.Name = "LogPos"
         Me.LogPos.Size = New System.Drawing.Size(100, 20)
-        Me.LogPos.Text = "Command position"
+        Me.LogPos.Text = "Command pos"
         '
         'ActPos
         '
         Me.ActPos.Location = New System.Drawing.Point(170, 20)
         Me.ActPos.Name = "ActPos"
         Me.ActPos.Size = New System.Drawing.Size(100, 20)
-        Me.ActPos.Text = "Actual position"
+        Me.ActPos.Text = "Actual pos"
         '
         'RunSpeed
         '
@@ -254,5 +254,29 @@ Partial Public Class MianForm
     Private m_hardStopEffect As Integer = -1
     Private m_hardStoplogic As Integer = 0
 #End Region
+
+    '启动卡，成功后开始刷新各轴状态
+    Private Sub MianForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        TLogPos.AddRange(New Label() {LogPosX, LogPosY, LogPosZ, LogPosA})
+        TActPos.AddRange(New Label() {ActPosX, ActPosY, ActPosZ, ActPosA})
+        TSpeed.AddRange(New Label() {RunSpeedX, RunSpeedY, RunSpeedZ, RunSpeedA})
+        Dim cards As Integer = CtrlCard.Init_Card()
+        If cards <= 0 Then
+            MessageBox.Show("No card was initialised (result " & cards & ").")
+            Return
+        End If
+        Timer1.Enabled = True
+    End Sub
+
+    '刷新各轴的指令位置、实际位置和速度
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Dim logPos, actPos, speed As Integer
+        For axis As Integer = 1 To MaxAxi
+            CtrlCard.Get_CurrentInf(axis, logPos, actPos, speed)
+            TLogPos(axis - 1).Text = logPos
+            TActPos(axis - 1).Text = actPos
+            TSpeed(axis - 1).Text = speed
+        Next
+    End Sub
 
 End Class
