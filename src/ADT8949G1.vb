@@ -12,7 +12,7 @@ Module ADT8949G1
 	'获取卡的固件版本号
 	Public Declare Function adt8949_get_firmware_ver Lib "adt8949.dll" (ByVal cardno As Integer) As Integer
 	'获取计算机中多块运动控卡信息
-	Public Declare Function adt8949_get_card_index Lib "adt8949.dll" (ByRef num As Long, ByRef index As Long) As Integer
+	Public Declare Function adt8949_get_card_index Lib "adt8949.dll" (ByRef num As Integer, ByRef index As Integer) As Integer
 	'卡复位
 	Public Declare Function adt8949_reset_card Lib "adt8949.dll" (ByVal cardno As Integer) As Integer
 	'给卡设置脉冲输出速率,单位是 pulse/ms
@@ -34,7 +34,7 @@ Module ADT8949G1
 	'设置cornstop1输入的处理模式与有效逻辑
 	Public Declare Function adt8949_set_stop1_mode Lib "adt8949.dll" (ByVal cardno As Integer, ByVal axis As Integer, ByVal v As Integer, ByVal logic As Integer, ByVal admode As Integer) As Integer
 	'设置软限位工作模式
-	Public Declare Function adt8949_set_softlimit_mode Lib "adt8949.dll" (ByVal cardno As Long, ByVal axis As Long, ByVal EnableFlag As Long, ByVal Ppos As Single, ByVal Npos As Single, ByVal admode As Long) As Long
+	Public Declare Function adt8949_set_softlimit_mode Lib "adt8949.dll" (ByVal cardno As Integer, ByVal axis As Integer, ByVal EnableFlag As Integer, ByVal Ppos As Single, ByVal Npos As Single, ByVal admode As Integer) As Integer
 	'配置输入端口模式
 	Public Declare Function adt8949_set_input_mode Lib "adt8949.dll" (ByVal cardno As Integer, ByVal axis As Integer, ByVal mode As Integer, ByVal port As Integer, ByVal logic As Integer, ByVal admode As Integer) As Integer
 	'设置急停信号输入电平
@@ -96,7 +96,7 @@ Module ADT8949G1
 	'获取运动速度值
 	Public Declare Function adt8949_get_speed Lib "adt8949.dll" (ByVal cardno As Integer, ByVal axis As Integer, ByRef speed As Single) As Integer
 	'获取当前可插入数据的 fifo 段号
-	Public Declare Function adt8949_get_inp_index Lib "adt8949.dll" (ByVal cardno As Long, ByRef index As Long) As Long
+	Public Declare Function adt8949_get_inp_index Lib "adt8949.dll" (ByVal cardno As Integer, ByRef index As Integer) As Integer
 	'单轴相对运动,保存在 fifo 中
 	Public Declare Function adt8949_pmove Lib "adt8949.dll" (ByVal cardno As Integer, ByVal axis As Integer, ByVal pos As Single) As Integer
 	'单轴绝对运动, 保存在 fifo 中
@@ -126,11 +126,11 @@ Module ADT8949G1
 	'三轴圆弧插补
 	Public Declare Function adt8949_inp_arc3 Lib "adt8949.dll" (ByVal cardno As Integer, ByVal index As Integer, ByVal arcmap As Integer, ByRef pos2 As Single, ByRef pos3 As Single, ByVal arc_flag As Integer) As Integer
 	'按绝对坐标三轴圆弧插补
-	Public Declare Function adt8949_inp_abs_arc3 Lib "adt8949.dll" (ByVal cardno As Long, ByVal index As Long, ByVal arcmap As Long, ByRef pos2 As Single, ByRef pos3 As Single, ByVal arc_flag As Long) As Long
+	Public Declare Function adt8949_inp_abs_arc3 Lib "adt8949.dll" (ByVal cardno As Integer, ByVal index As Integer, ByVal arcmap As Integer, ByRef pos2 As Single, ByRef pos3 As Single, ByVal arc_flag As Integer) As Integer
 	'二轴圆弧插补
 	Public Declare Function adt8949_inp_arc2 Lib "adt8949.dll" (ByVal cardno As Integer, ByVal index As Integer, ByVal arcmap As Byte, ByVal pos() As Single, ByVal Center() As Single, ByVal dir As Integer) As Integer
 	'按绝对坐标二轴圆弧插补
-	Public Declare Function adt8949_inp_abs_arc2 Lib "adt8949.dll" (ByVal cardno As Long, ByVal index As Long, ByVal arcmap As Long, ByRef pos As Single, ByRef Center As Single, ByVal dir As Long) As Long
+	Public Declare Function adt8949_inp_abs_arc2 Lib "adt8949.dll" (ByVal cardno As Integer, ByVal index As Integer, ByVal arcmap As Integer, ByRef pos As Single, ByRef Center As Single, ByVal dir As Integer) As Integer
 	'获取二轴圆弧长度
 	Public Declare Function adt8949_get_arc2_length Lib "adt8949.dll" (ByVal arcmap As Byte, ByRef pos As Single, ByRef Center As Single, ByVal dir As Integer, ByRef length As Single) As Integer
 	'获取三轴圆弧长度
