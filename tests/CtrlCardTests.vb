@@ -65,19 +65,9 @@ Public Class CtrlCardTests
     End Sub
 
     <Fact>
-    Public Sub SetupPosSetsCommandInModeZeroElseActual()
-        CtrlCard.Setup_Pos(3, 50, 0)
-        CtrlCard.Setup_Pos(3, 70, 2)
-        Dim logPos, actPos, speed As Integer
-        CtrlCard.Get_CurrentInf(3, logPos, actPos, speed)
-        Assert.Equal(50, logPos)
-        Assert.Equal(70, actPos)
-    End Sub
-
-    <Fact>
-    Public Sub GetCurrentInfFillsAllThreeAndReturnsTheCommandRead()
+    Public Sub SetupPosSetsCommandInModeZeroElseActualAndGetCurrentInfReadsThemBack()
         CtrlCard.Setup_Pos(4, 11, 0)
-        CtrlCard.Setup_Pos(4, 22, 1)
+        CtrlCard.Setup_Pos(4, 22, 2)
         Dim logPos As Integer = -1, actPos As Integer = -1, speed As Integer = 99
         Assert.Equal(0, CtrlCard.Get_CurrentInf(4, logPos, actPos, speed))
         Assert.Equal({11, 22, 0}, {logPos, actPos, speed})
